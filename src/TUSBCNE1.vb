@@ -12,7 +12,7 @@ Option Explicit On
 ''' by ReadCount or ReadCountCh, bit 27 (mask &amp;H8000000) marks minus rotation. Bit 26 (mask
 ''' &amp;H4000000) marks that the count is still being acquired.
 ''' </summary>
-Module TUSBCNE1
+Public Module TUSBCNE1
 	'※ 本ヘッダファイルストーリは Visual Basic 6.0 におけるド－キュメントエリアにおける宣言の一覧である。
 	'※ よって、サブルーチン本体の処理は記述されていない。
 	'
