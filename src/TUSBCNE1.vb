@@ -126,7 +126,7 @@ Public Module TUSBCNE1
 	'             bit27 = 1 : マイナス回転を示す、 0 : プラス回転
 	'             bit26 = 1 : ビジー状態 (カウント値を取得中 )
 	'  戻り値  :  正常終了 = 0 が返る、異常終了 = それ以外の値が返る
-	Public Declare Function Tusbs03cne1_ReadCount Lib "TUSBCNE1.DLL" (ByVal id As Short, ByRef data As Integer, ByRef dir_Renamed As Byte) As Short
+	Public Declare Function Tusbs03cne1_ReadCount Lib "TUSBCNE1.DLL" (ByVal id As Short, ByRef data As Integer, ByRef dir As Byte) As Short
 	'
 	'　　元宣言  :  long  Tusbs03cne1_ReadCountCh( int  id, unsigned char  ch, long*  data, unsigned char*  dir );
 	'
@@ -135,5 +135,5 @@ Public Module TUSBCNE1
 	'             UCH ch = 0(ch1) と 1(ch2) を指定
 	'             引数については Tusbs03cne1_ReadCount() と同じ
 	'  戻り値  :  正常終了 = 0 が返る、異常終了 = それ以外の値が返る
-	Public Declare Function Tusbs03cne1_ReadCountCh Lib "TUSBCNE1.DLL" (ByVal id As Short, ByVal ch As Byte, ByRef data As Integer, ByRef dir_Renamed As Byte) As Short
+	Public Declare Function Tusbs03cne1_ReadCountCh Lib "TUSBCNE1.DLL" (ByVal id As Short, ByVal ch As Byte, ByRef data As Integer, ByRef dir As Byte) As Short
 End Module
